@@ -38,6 +38,11 @@ Namespace vbAccelerator.Components.HotKey
             Me.Activate()
         End Sub
 
+        Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            m_hotKeys.RegisterAll()
+        End Sub
+
         Protected Overrides Sub WndProc(ByRef m As Message)
             If m.Msg = WM_HOTKEY Then
                 Dim id As Integer = m.WParam.ToInt32()
