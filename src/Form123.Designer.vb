@@ -153,17 +153,17 @@ Partial Public Class Form123
         '
         'btnmin
         '
-        Me.btnmin.Location = New System.Drawing.Point(250, 2)
+        Me.btnmin.Location = New System.Drawing.Point(242, 2)
         Me.btnmin.Name = "btnmin"
-        Me.btnmin.Size = New System.Drawing.Size(22, 20)
+        Me.btnmin.Size = New System.Drawing.Size(28, 24)
         Me.btnmin.TabIndex = 4
         Me.btnmin.Text = "_"
         '
         'closebtn
         '
-        Me.closebtn.Location = New System.Drawing.Point(274, 2)
+        Me.closebtn.Location = New System.Drawing.Point(270, 2)
         Me.closebtn.Name = "closebtn"
-        Me.closebtn.Size = New System.Drawing.Size(22, 20)
+        Me.closebtn.Size = New System.Drawing.Size(28, 24)
         Me.closebtn.TabIndex = 5
         Me.closebtn.Text = "X"
         '
