@@ -12,7 +12,7 @@ Public Class WScriptShell
     Public Function RegRead(ByVal name As String) As Object
         Dim keyPath As String = Nothing
         Dim valueName As String = Nothing
-        Dim root As RegistryKey = Split(name, keyPath, valueName)
+        Dim root As RegistryKey = RootOf(name, keyPath, valueName)
         Using key As RegistryKey = root.OpenSubKey(keyPath)
             Dim value As Object = Nothing
             If key IsNot Nothing Then value = key.GetValue(valueName)
@@ -26,23 +26,19 @@ Public Class WScriptShell
     Public Sub RegWrite(ByVal name As String, ByVal value As Object)
         Dim keyPath As String = Nothing
         Dim valueName As String = Nothing
-        Using key As RegistryKey = Split(name, keyPath, valueName).CreateSubKey(keyPath)
+        Using key As RegistryKey = RootOf(name, keyPath, valueName).CreateSubKey(keyPath)
             key.SetValue(valueName, value)
         End Using
     End Sub
 
-    Private Shared Function Split(ByVal name As String, ByRef keyPath As String, ByRef valueName As String) As RegistryKey
+    Private Shared Function RootOf(ByVal name As String, ByRef keyPath As String, ByRef valueName As String) As RegistryKey
         Dim first As Integer = name.IndexOf("\"c)
         Dim last As Integer = name.LastIndexOf("\"c)
         keyPath = name.Substring(first + 1, last - first - 1)
         valueName = name.Substring(last + 1)
-        Select Case name.Substring(0, first).ToUpperInvariant()
-            Case "HKLM", "HKEY_LOCAL_MACHINE"
-                Return Registry.LocalMachine
-            Case "HKCU", "HKEY_CURRENT_USER"
-                Return Registry.CurrentUser
-            Case Else
-                Throw New ArgumentException("Invalid root in registry key """ & name & """.")
-        End Select
+        If name.Substring(0, first) <> "HKLM" Then
+            Throw New ArgumentException("Invalid root in registry key """ & name & """.")
+        End If
+        Return Registry.LocalMachine
     End Function
 End Class
