@@ -113,7 +113,7 @@ Partial Public Class Form123
                         Case 0
                             Version = "Windows 95"
                         Case 10
-                            If .Version.Revision.ToString() = "2222A" Then
+                            If .Version.Build = 2222 Then
                                 Version = "Windows 98 Second Edition"
                             Else
                                 Version = "Windows 98"
@@ -384,7 +384,7 @@ Partial Public Class Form123
         Me.AxHideMyFoldersAx2.Enabled = Not IsHidingEnabled
         'unhide
         Me.AxHideMyFoldersAx2.Enabled = IsHidingEnabled
-        Process.Start(thepath)
+        If System.IO.Directory.Exists(thepath) Then Process.Start(thepath)
 
     End Sub
     Sub hides()
@@ -511,7 +511,8 @@ Partial Public Class Form123
                 res = BrowseFolderDialog.ShowDialog("Invalid directory. Please select folder to hide again.")
             ElseIf test = "My Documents" Then
                 res = BrowseFolderDialog.ShowDialog("Invalid directory. You cannot select the 'My Documents' root folder. Please select a different folder...")
-            Else
+            End If
+            If res <> "" And Not res.EndsWith("My Documents") Then
                 Try
                     res = SimpleCrypt(res)
                     Dim objShell0 As Object
@@ -524,6 +525,7 @@ Partial Public Class Form123
                     objShell2.RegWrite("HKLM\Software\Stealth Software\II", vartostorein)
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    Exit Sub
                 End Try
                 res = SimpleCrypt(res)
                 Dim mycls As New all_setup_1

@@ -19,10 +19,16 @@ Public Class Form123Tests
     Private ReadOnly modalCloser As New Timer With {.Interval = 200}
 
     Public Sub New()
-        ' Closes the message boxes and dialogs a user would answer.
+        ' Closes the message boxes and dialogs a user would answer; a folder dialog asked again takes its root folder.
         AddHandler modalCloser.Tick, Sub()
                                          For Each open As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
-                                             open.Close()
+                                             Dim tree = open.Controls.OfType(Of TreeView).FirstOrDefault()
+                                             If tree IsNot Nothing AndAlso open.Controls.OfType(Of Label).Any(Function(l) l.Text.StartsWith("Invalid directory")) Then
+                                                 tree.SelectedNode = tree.Nodes(0)
+                                                 open.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                             Else
+                                                 open.Close()
+                                             End If
                                          Next
                                      End Sub
         modalCloser.Start()
@@ -111,6 +117,12 @@ Public Class Form123Tests
         form.txtPassword2.Text = "two"
         Raise(form.btnSave, "OnClick")
         Assert.True(IsOpen(Of passwords_not_match)())
+
+        ' The folder dialog, cancelled, asks again: the folder chosen then is saved and hidden.
+        form.txtPassword2.Text = "one"
+        Raise(form.btnSave, "OnClick")
+        Assert.Equal(form.getMd5Hash("one").ToUpper() & "," & form.SimpleCrypt(Environment.GetFolderPath(Environment.SpecialFolder.Personal)), GetValue("chstr"))
+        Assert.True(form.AxHideMyFoldersAx2.IsHidingEnabled)
     End Sub
 
     <Fact>
@@ -160,6 +172,12 @@ Public Class Form123Tests
         Assert.False(form.AxHideMyFoldersAx2.IsHidingEnabled)
         Assert.True(form.NotifyIcon1.Visible)
         Assert.Equal("", form.txtPassword.Text)
+
+        ' A folder moved since setup is reported missing, not shell-opened.
+        SetValue("chstr", form.getMd5Hash("secret").ToUpper() & "," & form.SimpleCrypt(folder & "-moved"))
+        form.txtPassword.Text = "secret"
+        Raise(form.btnLogin, "OnClick")
+        Assert.True(form.NotifyIcon1.Visible)
     End Sub
 
     <Fact>
