@@ -55,8 +55,8 @@ Public Class Form123Tests
         Return form
     End Function
 
-    Private Function Stored(ByVal form As Form123, ByVal password As String) As String
-        Return form.getMd5Hash(password).ToUpper() & "," & form.SimpleCrypt(folder)
+    Private Function Stored(ByVal form As Form123, ByVal password As String, Optional ByVal path As String = Nothing) As String
+        Return form.getMd5Hash(password).ToUpper() & "," & form.SimpleCrypt(If(path, folder))
     End Function
 
     Private Shared Sub SetValue(ByVal name As String, ByVal value As String)
@@ -121,7 +121,7 @@ Public Class Form123Tests
         ' The folder dialog, cancelled, asks again: the folder chosen then is saved and hidden.
         form.txtPassword2.Text = "one"
         Raise(form.btnSave, "OnClick")
-        Assert.Equal(form.getMd5Hash("one").ToUpper() & "," & form.SimpleCrypt(Environment.GetFolderPath(Environment.SpecialFolder.Personal)), GetValue("chstr"))
+        Assert.Equal(Stored(form, "one", Environment.GetFolderPath(Environment.SpecialFolder.Personal)), GetValue("chstr"))
         Assert.True(form.AxHideMyFoldersAx2.IsHidingEnabled)
     End Sub
 
@@ -174,7 +174,7 @@ Public Class Form123Tests
         Assert.Equal("", form.txtPassword.Text)
 
         ' A folder moved since setup is reported missing, not shell-opened.
-        SetValue("chstr", form.getMd5Hash("secret").ToUpper() & "," & form.SimpleCrypt(folder & "-moved"))
+        SetValue("chstr", Stored(form, "secret", folder & "-moved"))
         form.txtPassword.Text = "secret"
         Raise(form.btnLogin, "OnClick")
         Assert.True(form.NotifyIcon1.Visible)
