@@ -61,8 +61,8 @@ Partial Public Class Form123
             check_initial_use()
             Dim objShell As Object
             objShell = CreateObject("WScript.Shell")
-            Dim test As Object = objShell.RegRead("HKLM\Software\Stealth Software\II")
-            If test = "1" Then
+            Dim showAtStart As Object = objShell.RegRead("HKLM\Software\Stealth Software\II")
+            If showAtStart = "1" Then
                 Me.Show()
                 Me.ShowInTaskbar = True
                 Me.Opacity = 100
@@ -172,8 +172,8 @@ Partial Public Class Form123
         Try
             Dim objShell As Object
             objShell = CreateObject("WScript.Shell")
-            Dim test As Object = objShell.RegRead("HKLM\Software\Stealth Software\ATR")
-            If test = "1000" Then
+            Dim state As Object = objShell.RegRead("HKLM\Software\Stealth Software\ATR")
+            If state = "1000" Then
                 FolderState = "Visible"
             Else
                 FolderState = "Hidden"
@@ -186,14 +186,14 @@ Partial Public Class Form123
     Sub set_folderstate()
         If FolderState = "Visible" Then
             Dim vartostorein = "2000"
-            Dim objShell2 As Object
-            objShell2 = CreateObject("WScript.Shell")
-            objShell2.RegWrite("HKLM\Software\Stealth Software\ATR", vartostorein)
+            Dim objShell As Object
+            objShell = CreateObject("WScript.Shell")
+            objShell.RegWrite("HKLM\Software\Stealth Software\ATR", vartostorein)
         Else
             Dim vartostorein = "1000"
-            Dim objShell2 As Object
-            objShell2 = CreateObject("WScript.Shell")
-            objShell2.RegWrite("HKLM\Software\Stealth Software\ATR", vartostorein)
+            Dim objShell As Object
+            objShell = CreateObject("WScript.Shell")
+            objShell.RegWrite("HKLM\Software\Stealth Software\ATR", vartostorein)
         End If
 
     End Sub
@@ -336,17 +336,17 @@ Partial Public Class Form123
         Dim i As Integer
         Dim loc
         Dim pass
-        Dim objShell1 As Object
-        objShell1 = CreateObject("WScript.Shell")
-        Dim test1 As Object = objShell1.RegRead("HKLM\Software\Stealth Software\chstr")
-        Dim test2 = test1.Split(",")
-        For i = test2.getLowerbound(0) To test2.getupperbound(0)
-            pass = test2(0)
-            loc = test2(1)
+        Dim objShell As Object
+        objShell = CreateObject("WScript.Shell")
+        Dim stored As Object = objShell.RegRead("HKLM\Software\Stealth Software\chstr")
+        Dim parts = stored.Split(",")
+        For i = parts.getLowerbound(0) To parts.getupperbound(0)
+            pass = parts(0)
+            loc = parts(1)
         Next
         thepath = SimpleCrypt(loc)
-        Dim test_pass = getMd5Hash(Me.txtPassword.Text).ToUpper
-        If pass = test_pass Then
+        Dim entered_pass = getMd5Hash(Me.txtPassword.Text).ToUpper
+        If pass = entered_pass Then
             Me.txtPassword.Text = ""
             Me.Hide()
             Me.ShowInTaskbar = False
@@ -389,14 +389,14 @@ Partial Public Class Form123
     End Sub
     Sub hides()
         Try
-            Dim objShell1 As Object
-            objShell1 = CreateObject("WScript.Shell")
+            Dim objShell As Object
+            objShell = CreateObject("WScript.Shell")
             Dim loc
-            Dim test1 As Object = objShell1.RegRead("HKLM\Software\Stealth Software\chstr")
-            Dim test2 = test1.Split(",")
+            Dim stored As Object = objShell.RegRead("HKLM\Software\Stealth Software\chstr")
+            Dim parts = stored.Split(",")
             Dim i As Integer
-            For i = test2.getLowerbound(0) To test2.getupperbound(0)
-                loc = test2(1)
+            For i = parts.getLowerbound(0) To parts.getupperbound(0)
+                loc = parts(1)
 
 
             Next
@@ -424,14 +424,14 @@ Partial Public Class Form123
     End Sub
     Sub hides2()
         Try
-            Dim objShell1 As Object
-            objShell1 = CreateObject("WScript.Shell")
+            Dim objShell As Object
+            objShell = CreateObject("WScript.Shell")
             Dim loc
-            Dim test1 As Object = objShell1.RegRead("HKLM\Software\Stealth Software\chstr")
-            Dim test2 = test1.Split(",")
+            Dim stored As Object = objShell.RegRead("HKLM\Software\Stealth Software\chstr")
+            Dim parts = stored.Split(",")
             Dim i As Integer
-            For i = test2.getLowerbound(0) To test2.getupperbound(0)
-                loc = test2(1)
+            For i = parts.getLowerbound(0) To parts.getupperbound(0)
+                loc = parts(1)
 
 
             Next
@@ -505,11 +505,11 @@ Partial Public Class Form123
 
             'FOLDER DIALOG
             Dim res = BrowseFolderDialog.ShowDialog("Select the directory to set as your hidden folder. Hidden directory is restricted to the 'My Documents' folder. You will not be able to change this directory...")
-            Dim test As String = ""
-            If res.Length >= 12 Then test = res.Substring(res.Length - 12)
+            Dim folderEnd As String = ""
+            If res.Length >= 12 Then folderEnd = res.Substring(res.Length - 12)
             If res = "" Then
                 res = BrowseFolderDialog.ShowDialog("Invalid directory. Please select folder to hide again.")
-            ElseIf test = "My Documents" Then
+            ElseIf folderEnd = "My Documents" Then
                 res = BrowseFolderDialog.ShowDialog("Invalid directory. You cannot select the 'My Documents' root folder. Please select a different folder...")
             End If
             If res <> "" And Not res.EndsWith("My Documents") Then
