@@ -72,10 +72,8 @@ Partial Public Class Form123
                 Me.Opacity = 0
                 Me.PictureBox1.Visible = False
                 myFormLibrary.Form123.BackgroundImage = Me.PictureBox2.BackgroundImage
-                Dim P0 As New Point(32, 232)
-                Dim P1 As New Point(32, 223)
-                Me.txtPassword.Location = P0
-                Me.enterpw.Location = P1
+                Me.txtPassword.Location = New Point(32, 232)
+                Me.enterpw.Location = New Point(32, 223)
                 Me.btnmin.Visible = False
             End If
             If btnSave.Visible = True Then
@@ -185,15 +183,13 @@ Partial Public Class Form123
     End Sub
     Sub set_folderstate()
         If FolderState = "Visible" Then
-            Dim vartostorein = "2000"
             Dim objShell As Object
             objShell = CreateObject("WScript.Shell")
-            objShell.RegWrite("HKLM\Software\Stealth Software\ATR", vartostorein)
+            objShell.RegWrite("HKLM\Software\Stealth Software\ATR", "2000")
         Else
-            Dim vartostorein = "1000"
             Dim objShell As Object
             objShell = CreateObject("WScript.Shell")
-            objShell.RegWrite("HKLM\Software\Stealth Software\ATR", vartostorein)
+            objShell.RegWrite("HKLM\Software\Stealth Software\ATR", "1000")
         End If
 
     End Sub
@@ -230,10 +226,8 @@ Partial Public Class Form123
                 Me.Opacity = 100
                 Me.PictureBox1.Visible = False
                 myFormLibrary.Form123.BackgroundImage = Me.PictureBox2.BackgroundImage
-                Dim p As New Point(32, 232)
-                Dim p2 As New Point(32, 223)
-                Me.txtPassword.Location = p
-                Me.enterpw.Location = p2
+                Me.txtPassword.Location = New Point(32, 232)
+                Me.enterpw.Location = New Point(32, 223)
                 Me.btnmin.Visible = False
                 Me.closebtn.Visible = True
             End If
@@ -515,14 +509,10 @@ Partial Public Class Form123
             If res <> "" And Not res.EndsWith("My Documents") Then
                 Try
                     res = SimpleCrypt(res)
-                    Dim objShell0 As Object
-                    objShell0 = CreateObject("WScript.Shell")
-                    objShell0.RegWrite("HKLM\Software\Stealth Software\chstr", getMd5Hash(txtPassword.Text).ToUpper + "," & res)
-                    Dim vartostorein = "0"
-
-                    Dim objShell2 As Object
-                    objShell2 = CreateObject("WScript.Shell")
-                    objShell2.RegWrite("HKLM\Software\Stealth Software\II", vartostorein)
+                    Dim objShell As Object
+                    objShell = CreateObject("WScript.Shell")
+                    objShell.RegWrite("HKLM\Software\Stealth Software\chstr", getMd5Hash(txtPassword.Text).ToUpper + "," & res)
+                    objShell.RegWrite("HKLM\Software\Stealth Software\II", "0")
                 Catch ex As Exception
                     MsgBox(ex.Message)
                     Exit Sub
@@ -578,10 +568,8 @@ Partial Public Class Form123
                 Me.Opacity = 100
                 Me.PictureBox1.Visible = False
                 myFormLibrary.Form123.BackgroundImage = Me.PictureBox2.BackgroundImage
-                Dim p As New Point(32, 232)
-                Dim p2 As New Point(32, 223)
-                Me.txtPassword.Location = p
-                Me.enterpw.Location = p2
+                Me.txtPassword.Location = New Point(32, 232)
+                Me.enterpw.Location = New Point(32, 223)
                 Me.btnmin.Visible = False
                 Me.closebtn.Visible = True
             End If
