@@ -53,7 +53,7 @@ Partial Public Class Form123
             If FolderState = "Visible" Then
                 set_folderstate()
                 Try
-                    hides2()
+                    hides_silently()
                 Catch ex As Exception
 
                 End Try
@@ -416,7 +416,7 @@ Partial Public Class Form123
             MsgBox(ex.Message & ": 2")
         End Try
     End Sub
-    Sub hides2()
+    Sub hides_silently()
         Try
             Dim objShell As Object
             objShell = CreateObject("WScript.Shell")
